@@ -1,0 +1,28 @@
+' One serial port and one form: the tests run one at a time.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+Public Class StartTests
+
+    <Fact>
+    Public Sub StartsListsThePortsAndLoadsTheSpeeds()
+        Dim exe = GetType(Form1).Assembly.Location
+        Dim start As New ProcessStartInfo("mono", """" & exe & """") With {.UseShellExecute = False, .RedirectStandardOutput = True}
+        Using program = Process.Start(start)
+            Thread.Sleep(3000)
+            Assert.False(program.HasExited)
+            program.Kill()
+            Dim printed = program.StandardOutput.ReadToEnd().Split({vbLf}, StringSplitOptions.RemoveEmptyEntries)
+            Assert.Equal(SerialPort.GetPortNames(), printed)
+        End Using
+
+        Dim form = Global.IASI.My.Forms.Form1
+        Try
+            form.Show()
+            Assert.Equal(16, form.cboSpeed.Items.Count)
+            Assert.Equal("9600", form.cboSpeed.SelectedItem)
+        Finally
+            form.Close()
+        End Try
+    End Sub
+
+End Class
