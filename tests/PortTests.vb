@@ -17,6 +17,8 @@ Public Class PortTests
 
     Private Shared Sub Open(form As Form1)
         form.cboPort.SelectedItem = Device
+        ' Mono's ReadExisting waits for data when none is buffered: a missing reply fails, not hangs.
+        form.port1.ReadTimeout = 2000
         form.cmdOpen.PerformClick()
     End Sub
 
