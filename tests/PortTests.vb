@@ -66,6 +66,7 @@ Public Class PortTests
     Public Sub SendEndsTheCommandWithCarriageReturn()
         WithForm(Sub(form)
                      Open(form)
+                     ' The empty box sends a bare CR, which the device ignores: the only reply is the echo.
                      form.cmdSend.PerformClick()
                      form.txtSend.Text = "STATUS?"
                      form.cmdSend.PerformClick()
