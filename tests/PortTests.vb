@@ -5,7 +5,7 @@ Public Class PortTests
 
     Private Const Device = "/dev/ttyUSB9"
 
-    Private Shared Sub WithForm(job As Action(Of Form1))
+    Friend Shared Sub WithForm(job As Action(Of Form1))
         Dim form = Global.IASI.My.Forms.Form1
         Try
             form.Show()

@@ -15,14 +15,10 @@ Public Class StartTests
             Assert.Equal(SerialPort.GetPortNames(), printed)
         End Using
 
-        Dim form = Global.IASI.My.Forms.Form1
-        Try
-            form.Show()
-            Assert.Equal(16, form.cboSpeed.Items.Count)
-            Assert.Equal("9600", form.cboSpeed.SelectedItem)
-        Finally
-            form.Close()
-        End Try
+        PortTests.WithForm(Sub(form)
+                               Assert.Equal(16, form.cboSpeed.Items.Count)
+                               Assert.Equal("9600", form.cboSpeed.SelectedItem)
+                           End Sub)
     End Sub
 
 End Class
