@@ -39,11 +39,16 @@ Public Class Form1
             cmdOpen.BackColor = Color.LightGray
             port1.Close()
         Else
-            ' A speed and a port must both be selected, since index -1 throws. The item string,
-            ' such as "9600", converts implicitly to the integer rate.
+            ' The item string, such as "9600", converts implicitly to the integer rate.
             port1.BaudRate = cboSpeed.Items.Item(cboSpeed.SelectedIndex)
-            port1.PortName = cboPort.Items.Item(cboPort.SelectedIndex)
-            port1.Open()
+            Try
+                port1.PortName = cboPort.Items.Item(cboPort.SelectedIndex)
+                port1.Open()
+            Catch ex As Exception
+                ' No port chosen (index -1), or the port is in use or gone: say so, and it stays closed.
+                MsgBox(ex.Message, MsgBoxStyle.Exclamation)
+                Exit Sub
+            End Try
             ' Reached only if Open did not throw, so the button shows Open only for an open port.
             cmdOpen.Text = "Open"
             cmdOpen.BackColor = Color.LightGreen
@@ -81,14 +86,16 @@ Public Class Form1
     End Sub
 
     Public Sub Sout(ByVal t)
-        port1.Write(t)
+        ' A port that is not open takes nothing.
+        If port1.IsOpen Then port1.Write(t)
     End Sub
 
     Public Function Sin()
         ' Local, separate from the tick counter field.
         Dim t1
-        ' Returns only what is buffered now, which may be a partial reply or an empty string.
-        t1 = port1.ReadExisting
+        ' Returns only what is buffered now, which may be a partial reply; Nothing when the port is
+        ' not open or nothing is buffered (Mono's ReadExisting would wait for data).
+        If port1.IsOpen AndAlso port1.BytesToRead > 0 Then t1 = port1.ReadExisting
         Sin = t1
     End Function
 
@@ -111,6 +118,8 @@ Public Class Form1
     End Sub
 
     Private Sub port1_DataReceived(ByVal sender As System.Object, ByVal e As System.IO.Ports.SerialDataReceivedEventArgs) Handles port1.DataReceived
-        editRecieved.Text += Sin()
+        ' Raised on a serial worker thread: the box is changed on the form's thread. While Connect
+        ' waits (Timer1 on), the reply is left in the buffer for Connect to read.
+        BeginInvoke(Sub() If Not Timer1.Enabled Then editRecieved.Text += Sin())
     End Sub
 End Class

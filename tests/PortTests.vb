@@ -27,6 +27,26 @@ Public Class PortTests
         Return form.Sin()
     End Function
 
+    ' Clicks, and closes the message box that the click shows; says whether one was shown.
+    Private Shared Function ShowsMessage(form As Form1, button As Button) As Boolean
+        Dim shown = False
+        Using closer As New Windows.Forms.Timer With {.Interval = 200, .Enabled = True}
+            AddHandler closer.Tick, Sub()
+                                        For Each box In Application.OpenForms.Cast(Of Form)().Where(Function(f) f IsNot form).ToList()
+                                            shown = True
+                                            box.Close()
+                                        Next
+                                    End Sub
+            button.PerformClick()
+        End Using
+        Return shown
+    End Function
+
+    ' What the serial port does when data comes in.
+    Private Shared Sub DataArrives(form As Form1)
+        Raise(form.port1, "OnDataReceived", Activator.CreateInstance(GetType(SerialDataReceivedEventArgs), BindingFlags.NonPublic Or BindingFlags.Instance, Nothing, {SerialData.Chars}, Nothing))
+    End Sub
+
     Private Shared Sub Raise(target As Object, method As String, args As Object)
         target.GetType().GetMethod(method, BindingFlags.NonPublic Or BindingFlags.Instance, Nothing, {args.GetType()}, Nothing).Invoke(target, {args})
     End Sub
@@ -34,8 +54,11 @@ Public Class PortTests
     <Fact>
     Public Sub OpenButtonOpensAndClosesThePort()
         WithForm(Sub(form)
-                     ' No port chosen: Open throws and the button stays closed.
-                     Assert.ThrowsAny(Of ArgumentException)(Sub() form.cmdOpen.PerformClick())
+                     ' No port chosen, then a port that is gone: a message, and the port stays closed.
+                     Assert.True(ShowsMessage(form, form.cmdOpen))
+                     form.cboPort.Items.Add("/dev/ttyUSB7")
+                     form.cboPort.SelectedItem = "/dev/ttyUSB7"
+                     Assert.True(ShowsMessage(form, form.cmdOpen))
                      Assert.Equal("Closed", form.cmdOpen.Text)
                      Assert.False(form.port1.IsOpen)
 
@@ -54,7 +77,13 @@ Public Class PortTests
     <Fact>
     Public Sub ConnectButtonsShowTheAnswerForTheirMode()
         WithForm(Sub(form)
+                     ' Not open yet: nothing is sent or read.
+                     form.cmdInv.PerformClick()
+                     Assert.Equal("", form.txtInv.Text)
+
                      Open(form)
+                     ' Data that comes in while Connect waits is left for Connect to read.
+                     AddHandler form.Timer1.Tick, Sub() If form.t1 = 8 Then DataArrives(form)
                      form.cmdInv.PerformClick()
                      Assert.StartsWith("Connected, inverted", form.txtInv.Text)
                      form.cmdNon.PerformClick()
@@ -66,8 +95,9 @@ Public Class PortTests
     Public Sub SendEndsTheCommandWithCarriageReturn()
         WithForm(Sub(form)
                      Open(form)
-                     ' The empty box sends a bare CR, which the device ignores: the only reply is the echo.
+                     ' The empty box sends a bare CR, which the device ignores: nothing to read, then the echo.
                      form.cmdSend.PerformClick()
+                     Assert.Null(Reply(form))
                      form.txtSend.Text = "STATUS?"
                      form.cmdSend.PerformClick()
                      Assert.Equal("STATUS?" & vbCrLf, Reply(form))
@@ -81,11 +111,15 @@ Public Class PortTests
                      form.txtSend.Text = "DATA"
                      form.cmdSend.PerformClick()
                      Thread.Sleep(300)
-                     Dim args = Activator.CreateInstance(GetType(SerialDataReceivedEventArgs), BindingFlags.NonPublic Or BindingFlags.Instance, Nothing, {SerialData.Chars}, Nothing)
-                     Dim eventThread As New Thread(Sub() Raise(form.port1, "OnDataReceived", args))
+                     Dim changedOn As Thread = Nothing
+                     AddHandler form.editRecieved.TextChanged, Sub() changedOn = Thread.CurrentThread
+                     Dim eventThread As New Thread(Sub() DataArrives(form))
                      eventThread.Start()
                      eventThread.Join()
+                     Application.DoEvents()
                      Assert.StartsWith("DATA", form.editRecieved.Text)
+                     ' Changed on the form's thread, not the serial one.
+                     Assert.Same(Thread.CurrentThread, changedOn)
                  End Sub)
     End Sub
 
