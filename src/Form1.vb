@@ -91,12 +91,9 @@ Public Class Form1
     End Sub
 
     Public Function Sin()
-        ' Local, separate from the tick counter field.
-        Dim t1
         ' Returns only what is buffered now, which may be a partial reply; Nothing when the port is
         ' not open or nothing is buffered (Mono's ReadExisting would wait for data).
-        If port1.IsOpen AndAlso port1.BytesToRead > 0 Then t1 = port1.ReadExisting
-        Sin = t1
+        If port1.IsOpen AndAlso port1.BytesToRead > 0 Then Sin = port1.ReadExisting
     End Function
 
     Private Sub cmdInv_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdInv.Click
